@@ -34,7 +34,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub PickPutsTheChosenPathInTheBoxAndCancelKeepsIt()
-        Dim dump As String = WriteDump("card.dump", 1024)
+        Dim dump As String = WriteDump(1024)
         Dim titles As List(Of String) = Answered(AddressOf ClickFileBox, Sub(dialog) Choose(dialog, dump))
         Assert.Equal({"Open Dump File"}, titles)
         Assert.Equal(dump, Form.TextBoxFilePath.Text)
@@ -45,21 +45,21 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ConvertWritesHexTextBesideA1024ByteDump()
-        Dim dump As String = WriteDump("card.dump", 1024)
+        Dim dump As String = WriteDump(1024)
         Assert.Equal({"Congratulation!"}, ClickStart(dump))
         Assert.Equal(HexText(File.ReadAllBytes(dump)), File.ReadAllText(dump & ".txt"))
     End Sub
 
     <Fact>
     Public Sub ConvertWritesOnlyTheFirstKilobyteOfA4096ByteDump()
-        Dim dump As String = WriteDump("card.dump", 4096)
+        Dim dump As String = WriteDump(4096)
         Assert.Equal({"Congratulation!"}, ClickStart(dump))
         Assert.Equal(HexText(File.ReadAllBytes(dump).Take(1024).ToArray()), File.ReadAllText(dump & ".txt"))
     End Sub
 
     <Fact>
     Public Sub ConvertOfAnotherLengthWritesNothingAndSaysNothing()
-        Dim dump As String = WriteDump("card.dump", 2048)
+        Dim dump As String = WriteDump(2048)
         Assert.Empty(ClickStart(dump))
         Assert.False(File.Exists(dump & ".txt"))
     End Sub
@@ -76,10 +76,10 @@ Public Class Form1Tests
         Assert.True(Form.LinkLabel1.LinkVisited)
     End Sub
 
-    Private Function WriteDump(name As String, length As Integer) As String
+    Private Function WriteDump(length As Integer) As String
         Dim bytes(length - 1) As Byte
         Call New Random(length).NextBytes(bytes)
-        Dim dump As String = Path.Combine(Folder, name)
+        Dim dump As String = Path.Combine(Folder, "card.dump")
         File.WriteAllBytes(dump, bytes)
         Return dump
     End Function
