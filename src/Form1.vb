@@ -11,7 +11,7 @@ Public Class Form1
         Dim DumpPath As String = Me.TextBoxFilePath.Text
         If Not DumpPath = "" Then
             Me.TextBoxFilePath.Text = DumpPath
-            Dim FileStr As FileStream = New FileStream(DumpPath, FileMode.Open)
+            Dim FileStr As FileStream = New FileStream(DumpPath, FileMode.Open, FileAccess.Read)
             Dim FileBinary As BinaryReader = New BinaryReader(FileStr)
             Dim DataByte As Byte
             Dim FileName As String = My.Computer.FileSystem.GetName(DumpPath)

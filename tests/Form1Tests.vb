@@ -46,7 +46,10 @@ Public Class Form1Tests
     <Fact>
     Public Sub ConvertWritesHexTextBesideA1024ByteDump()
         Dim dump As String = WriteDump(1024)
-        Assert.Equal({"Congratulation!"}, ClickStart(dump))
+        ' A reader that lets others only read the dump, as a read-only file does: Start needs only reading.
+        Using reader As New FileStream(dump, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Assert.Equal({"Congratulation!"}, ClickStart(dump))
+        End Using
         Assert.Equal(HexText(File.ReadAllBytes(dump)), File.ReadAllText(dump & ".txt"))
     End Sub
 
