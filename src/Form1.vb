@@ -16,29 +16,29 @@ Public Class Form1
             Dim DataByte As Byte
             Dim FileName As String = My.Computer.FileSystem.GetName(DumpPath)
             Dim ParentPath As String = My.Computer.FileSystem.GetParentPath(DumpPath)
-            Dim LastByte As Byte = 0
-            Dim NextLine As Byte = 0
+            Dim BytesInLine As Byte = 0
+            Dim LinesInBlock As Byte = 0
             FileBinary.BaseStream.Position = 0
             Dim DataCollection As String = ""
             Select Case FileBinary.BaseStream.Length
                 Case 1024
                     Do
                         DataByte = FileBinary.ReadByte
-                        LastByte += 1
+                        BytesInLine += 1
                         ' Hex gives upper-case digits with no leading zero, so the padding keeps
                         ' two characters per byte. For example, 10 becomes "0A".
                         DataCollection += Hex(DataByte).PadLeft(2, "0")
-                        If LastByte = 16 Then
+                        If BytesInLine = 16 Then
                             DataCollection += vbCrLf
-                            LastByte = 0
-                            NextLine += 1
+                            BytesInLine = 0
+                            LinesInBlock += 1
                         End If
                         ' This check comes after the line break, so a blank line follows every
                         ' fourth line, which is every 64 bytes. 1024 bytes give 64 lines in 16
                         ' blocks.
-                        If NextLine = 4 Then
+                        If LinesInBlock = 4 Then
                             DataCollection += vbCrLf
-                            NextLine = 0
+                            LinesInBlock = 0
                         End If
                     Loop Until FileBinary.BaseStream.Position >= FileBinary.BaseStream.Length
                     FileStr.Close()
@@ -52,16 +52,16 @@ Public Class Form1
                     ' bytes are not read.
                     While FileBinary.BaseStream.Position < 1024
                         DataByte = FileBinary.ReadByte
-                        LastByte += 1
+                        BytesInLine += 1
                         DataCollection += Hex(DataByte).PadLeft(2, "0")
-                        If LastByte = 16 Then
+                        If BytesInLine = 16 Then
                             DataCollection += vbCrLf
-                            LastByte = 0
-                            NextLine += 1
+                            BytesInLine = 0
+                            LinesInBlock += 1
                         End If
-                        If NextLine = 4 Then
+                        If LinesInBlock = 4 Then
                             DataCollection += vbCrLf
-                            NextLine = 0
+                            LinesInBlock = 0
                         End If
                     End While
                     FileStr.Close()
