@@ -92,8 +92,7 @@ Public Class Form1
         Me.OpenFileDialog1.FileName = ""
         ' Cancelling keeps the previously chosen path.
         If Me.OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim DumpPath As String = Me.OpenFileDialog1.FileName
-            Me.TextBoxFilePath.Text = DumpPath
+            Me.TextBoxFilePath.Text = Me.OpenFileDialog1.FileName
         End If
     End Sub
 
