@@ -10,7 +10,6 @@ Public Class Form1
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim DumpPath As String = Me.TextBoxFilePath.Text
         If Not DumpPath = "" Then
-            Me.TextBoxFilePath.Text = DumpPath
             Dim FileStr As FileStream = New FileStream(DumpPath, FileMode.Open, FileAccess.Read)
             Dim FileBinary As BinaryReader = New BinaryReader(FileStr)
             Dim DataByte As Byte
